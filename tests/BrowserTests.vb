@@ -16,7 +16,7 @@ Public Class BrowserTests
     End Sub
 
     Private Sub WriteSites(ParamArray Paths() As String)
-        IO.File.WriteAllText(SitesFile, String.Concat(Paths.Select(Function(p) "http://127.0.0.1:" & Site.Port & p & vbCrLf)))
+        IO.File.WriteAllText(SitesFile, String.Concat(Paths.Select(Function(p) Site.Url(p) & vbCrLf)))
     End Sub
 
     Private Sub Lookup(Domain As String)
@@ -75,7 +75,7 @@ Public Class BrowserTests
         Lookup("example.com")
         PumpUntil(Function() Not My.Forms.frmMain.btnStop.Enabled)
         Dim Browser As CustomBrowser = My.Forms.frmMain.TabControl1.SelectedTab.Tag
-        Browser.Navigate("http://127.0.0.1:" & Site.Port & "/second")
+        Browser.Navigate(Site.Url("/second"))
         PumpUntil(Function() Not My.Forms.frmMain.btnStop.Enabled)
         Assert.True(My.Forms.frmMain.btnBackward.Enabled)
         Assert.False(My.Forms.frmMain.btnForward.Enabled)
@@ -101,7 +101,7 @@ Public Class BrowserTests
 
         My.Forms.frmMain.cboURL1.Items.Clear()
         Dim Browser As CustomBrowser = My.Forms.frmMain.TabControl1.SelectedTab.Tag
-        Browser.Navigate("http://127.0.0.1:" & Site.Port & "/hold/")
+        Browser.Navigate(Site.Url("/hold/"))
         PumpUntil(Function() Site.Seen("/hold/") = 1)
         My.Forms.frmMain.btnStop.PerformClick()
         Site.Release()

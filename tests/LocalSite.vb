@@ -14,11 +14,15 @@ Public Class LocalSite
         Probe.Start()
         Port = CType(Probe.LocalEndpoint, Net.IPEndPoint).Port
         Probe.Stop()
-        Listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
+        Listener.Prefixes.Add(Url("/"))
         Listener.Prefixes.Add("http://localhost:" & Port & "/")
         Listener.Start()
         Listener.BeginGetContext(AddressOf Answer, Nothing)
     End Sub
+
+    Public Function Url(Path As String) As String
+        Return "http://127.0.0.1:" & Port & Path
+    End Function
 
     Public Function Seen(PathAndQuery As String) As Integer
         Return Requests.Where(Function(r) r = PathAndQuery).Count()
