@@ -30,30 +30,36 @@ Public Class frmMain
     Public Sub RemoveAll(ByRef TabControl As TabControl)
 
         ' The count is read once, when the loop starts, and index 0 is removed each time because
-        ' the remaining pages shift down.
+        ' the remaining pages shift down. Each page is disposed with its browser.
         For i As Long = 1 To TabControl.TabPages.Count
+            Dim TP As TabPage = TabControl.TabPages(0)
             TabControl.TabPages.RemoveAt(0)
+            TP.Dispose()
         Next
 
     End Sub
 
     Private Sub btnBack_Click(sender As System.Object, e As System.EventArgs)
+        If TabControl1.SelectedTab Is Nothing Then Exit Sub
         Dim WB As CustomBrowser = TabControl1.SelectedTab.Tag
         WB.GoBack()
     End Sub
 
     Private Sub btnForward_Click(sender As System.Object, e As System.EventArgs)
+        If TabControl1.SelectedTab Is Nothing Then Exit Sub
         Dim WB As CustomBrowser = TabControl1.SelectedTab.Tag
         WB.GoForward()
 
     End Sub
 
     Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs)
+        If TabControl1.SelectedTab Is Nothing Then Exit Sub
         Dim WB As CustomBrowser = TabControl1.SelectedTab.Tag
         WB.Refresh()
     End Sub
 
     Private Sub btnStop_Click(sender As System.Object, e As System.EventArgs)
+        If TabControl1.SelectedTab Is Nothing Then Exit Sub
         Dim WB As CustomBrowser = TabControl1.SelectedTab.Tag
         WB.Stop()
 

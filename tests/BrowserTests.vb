@@ -50,10 +50,12 @@ Public Class BrowserTests
         Assert.Equal(2, My.Forms.frmMain.TabControl1.TabPages.Count)
         Assert.Equal(1, Site.Seen("/a/example.com"))
         Assert.Equal(1, Site.Seen("/b?q=example.com"))
+        Dim FirstBrowser As CustomBrowser = My.Forms.frmMain.TabControl1.TabPages(0).Tag
 
         Lookup("example.org")
         PumpUntil(Function() Site.Requests.Count = 4)
         Assert.Equal(2, My.Forms.frmMain.TabControl1.TabPages.Count)
+        Assert.True(FirstBrowser.IsDisposed)
         Assert.Equal(1, Site.Seen("/a/example.org"))
     End Sub
 
@@ -71,6 +73,10 @@ Public Class BrowserTests
 
     <Fact>
     Public Sub BackAndForwardFollowTheSelectedTabsHistory()
+        ' With no tab open yet, the buttons do nothing.
+        My.Forms.frmMain.btnBackward.PerformClick()
+        My.Forms.frmMain.btnForward.PerformClick()
+
         WriteSites("/first/[domain]")
         Lookup("example.com")
         PumpUntil(Function() Not My.Forms.frmMain.btnStop.Enabled)
@@ -92,6 +98,9 @@ Public Class BrowserTests
 
     <Fact>
     Public Sub RefreshLoadsThePageAgainAndStopEndsALoad()
+        My.Forms.frmMain.btnRefresh.PerformClick()
+        My.Forms.frmMain.btnStop.PerformClick()
+
         WriteSites("/a/[domain]")
         Lookup("example.com")
         PumpUntil(Function() Not My.Forms.frmMain.btnStop.Enabled)
