@@ -143,6 +143,7 @@ Public Class frmMain
     End Sub
 
     Private Sub Form1_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
+        If TabControl1.SelectedTab Is Nothing Then Exit Sub
         Dim WB As CustomBrowser = TabControl1.SelectedTab.Tag
 
     End Sub
@@ -163,17 +164,23 @@ Public Class frmMain
         Dim sDomain As String
         sDomain = cboURL1.Text
 
-        If InStr(sDomain, "http://") > 0 Then
+        If InStr(sDomain, "http://") = 1 Then
             sDomain = Mid(sDomain, Len("http://") + 1)
         End If
 
-        If InStr(sDomain, "www.") > 0 Then
+        If InStr(sDomain, "https://") = 1 Then
+            sDomain = Mid(sDomain, Len("https://") + 1)
+        End If
+
+        If InStr(sDomain, "www.") = 1 Then
             sDomain = Mid(sDomain, Len("www.") + 1)
         End If
 
         cboURL1.Text = sDomain
 
-        Dim sWebsites() As String = Split(GetFileContents(System.Windows.Forms.Application.StartupPath + "\sites.txt"), vbCrLf)
+        Dim sErrInfo As String = ""
+        Dim sWebsites() As String = Split(GetFileContents(System.Windows.Forms.Application.StartupPath + "\sites.txt", sErrInfo), vbCrLf)
+        If sErrInfo <> "" Then MsgBox(sErrInfo, vbExclamation + vbOKOnly)
 
         ' Loops to UBound - 1, so the last piece of the split is never used. Each sites.txt line
         ' should end with a line break, and "[domain]" in it is replaced by the domain.
