@@ -131,7 +131,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+    Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Dim sCurrPath As String = System.Windows.Forms.Application.StartupPath
         sCurrPath = sCurrPath.Substring(0, sCurrPath.LastIndexOf("\") + 1)
 
@@ -142,7 +142,7 @@ Public Class frmMain
         Me.Icon = m_icoHappy
     End Sub
 
-    Private Sub Form1_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
+    Private Sub frmMain_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
         If TabControl1.SelectedTab Is Nothing Then Exit Sub
         Dim WB As CustomBrowser = TabControl1.SelectedTab.Tag
 
