@@ -118,9 +118,9 @@ Public Class frmMain
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Me.Hide()
-            ' Items(0) is the Show/Hide toggle. Its text must match the Case labels in
+            ' HideToolStripMenuItem is the Show/Hide toggle. Its text must match the Case labels in
             ' ContextMenuStrip1_ItemClicked.
-            ContextMenuStrip1.Items(0).Text = "Show"
+            HideToolStripMenuItem.Text = "Show"
 
             ' The per-executable "bShow" setting makes the tray balloon appear on the first hide
             ' only.
@@ -227,7 +227,7 @@ Public Class frmMain
     Private Sub NotifyIcon1_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Me.Show()
-            ContextMenuStrip1.Items(0).Text = "Hide"
+            HideToolStripMenuItem.Text = "Hide"
         End If
     End Sub
 
@@ -238,10 +238,10 @@ Public Class frmMain
                 g_bExit = True
                 Me.Close()
             Case "Show"
-                ContextMenuStrip1.Items(0).Text = "Hide"
+                HideToolStripMenuItem.Text = "Hide"
                 Me.Show()
             Case "Hide"
-                ContextMenuStrip1.Items(0).Text = "Show"
+                HideToolStripMenuItem.Text = "Show"
                 Me.Hide()
 
         End Select

@@ -33,7 +33,7 @@ Public Class TrayTests
 
         Assert.False(My.Forms.frmMain.Visible)
         Assert.False(My.Forms.frmMain.IsDisposed)
-        Assert.Equal("Show", My.Forms.frmMain.ContextMenuStrip1.Items(0).Text)
+        Assert.Equal("Show", My.Forms.frmMain.HideToolStripMenuItem.Text)
         Assert.Equal("Yes", GetSetting(exe, "Systray", "bShow", "No"))
     End Sub
 
