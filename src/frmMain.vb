@@ -132,9 +132,6 @@ Public Class frmMain
     End Sub
 
     Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-        Dim sCurrPath As String = System.Windows.Forms.Application.StartupPath
-        sCurrPath = sCurrPath.Substring(0, sCurrPath.LastIndexOf("\") + 1)
-
         m_icoHappy = Me.Icon
 
 
